@@ -97,7 +97,7 @@ Public Class RenvenixCrypAPI
             ElseIf Me.m_EncDec_Algo_Id = EC_CRYPT_ALGO_ID.Triple_DES_Single Then
                 sResult = EncryptData3DESSingle(Data, Password)
             ElseIf Me.m_EncDec_Algo_Id = EC_CRYPT_ALGO_ID.DES Then
-                sResult = EncryptDataDES(Data, Password)
+                sResult = EncryptDataDES(PaddString(Data, 8, Me.HEXToASCII("FF")), Password)
             End If
 
             '**** Validar si se tiene que convertir a Hexadecimal para enviar como resultado
@@ -136,7 +136,7 @@ Public Class RenvenixCrypAPI
             ElseIf Me.m_EncDec_Algo_Id = EC_CRYPT_ALGO_ID.Triple_DES_Single Then
                 sResult = Me.DecryptData3DESSingle(Data, Password)
             ElseIf Me.m_EncDec_Algo_Id = EC_CRYPT_ALGO_ID.DES Then
-                sResult = Me.DecryptDataDES(Data, Password)
+                sResult = Me.DecryptDataDES(Data, Password).TrimEnd(Me.HEXToASCII("FF"))
             End If
 
         Catch ex As Exception
@@ -455,7 +455,7 @@ Public Class RenvenixCrypAPI
             '    logrando el efecto de NO volver el trabajo mas largo, osea, 3 en 1 ;)
             sResult = DecryptDataDES(sResult, sPass3)
             sResult = EncryptDataDES(sResult, sPass2)
-            sResult = DecryptDataDES(sResult, sPass1)
+            sResult = DecryptDataDES(sResult, sPass1).TrimEnd(Me.HEXToASCII("FF"))
 
         Catch ex As Exception
             sResult = ""
@@ -696,13 +696,13 @@ Public Class RenvenixCrypAPI
     End Sub
 
     ''' <summary>
-    ''' Funcion <<Privada>> utilizada por el algoritmo 3DES Single 
+    ''' Funcion <<Privada>> utilizada por los algoritmos DES y 3DES Single 
     ''' </summary>
     ''' <param name="Cadena">Cadena a padear</param>
     ''' <param name="PadFact">Factor de padeo ( obligatorio 8 )</param>
     ''' <param name="PadCar">Caracter de Padeo</param>
     ''' <returns>Cadena padeada</returns>
-    ''' <remarks>Usado para el algoritmo 3DES Single</remarks>
+    ''' <remarks>Usado para los algoritmos DES y 3DES Single</remarks>
     Private Function PaddString(ByVal Cadena As String, ByVal PadFact As Integer, ByVal PadCar As String) As String
         Dim sReturn As String = ""
 

@@ -25,13 +25,15 @@ Public Class RenvenixCrypAPITests
         Assert.Equal("Hola mundo", api.DecryptData(sEnc, "secreto"))
     End Sub
 
-    <Fact>
-    Public Sub DesEncryptsWholeBlocksAndBack()
+    <Theory>
+    <InlineData("12345678abcdefgh", "8F3692AEAFA915142DDEE1E900894275")>
+    <InlineData("Hola mundo", "5A84EB89EBB28F5CCF10AEE826787BFC")>
+    Public Sub DesEncryptsAnyLengthAndBack(sText As String, sExpected As String)
         Dim api As New ZalvaLor.RenvenixCrypAPI
         api.EncryptionAlgorithm = EC_CRYPT_ALGO_ID.DES
-        Dim sEnc As String = api.EncryptData("12345678abcdefgh", "clave123")
-        Assert.Equal("8F3692AEAFA915142DDEE1E900894275", sEnc)
-        Assert.Equal("12345678abcdefgh", api.DecryptData(sEnc, "clave123"))
+        Dim sEnc As String = api.EncryptData(sText, "clave123")
+        Assert.Equal(sExpected, sEnc)
+        Assert.Equal(sText, api.DecryptData(sEnc, "clave123"))
     End Sub
 
     <Theory>
@@ -42,7 +44,7 @@ Public Class RenvenixCrypAPITests
         api.EncryptionAlgorithm = EC_CRYPT_ALGO_ID.Triple_DES_Single
         Dim sEnc As String = api.EncryptData("Hola mundo", sKey)
         Assert.Equal(sExpected, sEnc)
-        Assert.Equal("Hola mundo" & api.HEXToASCII("FFFFFFFFFFFF"), api.DecryptData(sEnc, sKey))
+        Assert.Equal("Hola mundo", api.DecryptData(sEnc, sKey))
     End Sub
 
     <Fact>
