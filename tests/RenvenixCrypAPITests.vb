@@ -26,25 +26,16 @@ Public Class RenvenixCrypAPITests
     End Sub
 
     <Theory>
-    <InlineData("12345678abcdefgh", "8F3692AEAFA915142DDEE1E900894275")>
-    <InlineData("Hola mundo", "5A84EB89EBB28F5CCF10AEE826787BFC")>
-    Public Sub DesEncryptsAnyLengthAndBack(sText As String, sExpected As String)
+    <InlineData(EC_CRYPT_ALGO_ID.DES, "12345678abcdefgh", "clave123", "8F3692AEAFA915142DDEE1E900894275")>
+    <InlineData(EC_CRYPT_ALGO_ID.DES, "Hola mundo", "clave123", "5A84EB89EBB28F5CCF10AEE826787BFC")>
+    <InlineData(EC_CRYPT_ALGO_ID.Triple_DES_Single, "Hola mundo", "0123456789ABCDEF", "6A87FF2BD13E08BA02AAF02A457C89B5")>
+    <InlineData(EC_CRYPT_ALGO_ID.Triple_DES_Single, "Hola mundo", "0123456789ABCDEFfedcba98", "011E2F8692ED1BA102D07D5F4A37A1C2")>
+    Public Sub DesAndTripleDesSinglePadAnyLengthAndBack(iAlgo As EC_CRYPT_ALGO_ID, sText As String, sKey As String, sExpected As String)
         Dim api As New ZalvaLor.RenvenixCrypAPI
-        api.EncryptionAlgorithm = EC_CRYPT_ALGO_ID.DES
-        Dim sEnc As String = api.EncryptData(sText, "clave123")
+        api.EncryptionAlgorithm = iAlgo
+        Dim sEnc As String = api.EncryptData(sText, sKey)
         Assert.Equal(sExpected, sEnc)
-        Assert.Equal(sText, api.DecryptData(sEnc, "clave123"))
-    End Sub
-
-    <Theory>
-    <InlineData("0123456789ABCDEF", "6A87FF2BD13E08BA02AAF02A457C89B5")>
-    <InlineData("0123456789ABCDEFfedcba98", "011E2F8692ED1BA102D07D5F4A37A1C2")>
-    Public Sub TripleDesSingleTakesTwoOrThreeKeys(sKey As String, sExpected As String)
-        Dim api As New ZalvaLor.RenvenixCrypAPI
-        api.EncryptionAlgorithm = EC_CRYPT_ALGO_ID.Triple_DES_Single
-        Dim sEnc As String = api.EncryptData("Hola mundo", sKey)
-        Assert.Equal(sExpected, sEnc)
-        Assert.Equal("Hola mundo", api.DecryptData(sEnc, sKey))
+        Assert.Equal(sText, api.DecryptData(sEnc, sKey))
     End Sub
 
     <Fact>
