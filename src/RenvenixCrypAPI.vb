@@ -294,7 +294,7 @@ Public Class RenvenixCrypAPI
             bHash = CalcHash(bPassword, TYPE_HASH.MD5)
 
             '**** Se crea la llave de 24 bytes usando el hash de 16
-            bKey = CryptDeriveKey(bHash, 24, 2)
+            bKey = CryptDeriveKey(bHash, 24, TYPE_HASH.MD5)
 
             '**** Ajustar la paridad de la llave
             MakeParity(bKey)
@@ -354,7 +354,7 @@ Public Class RenvenixCrypAPI
             bHash = CalcHash(bPassword, TYPE_HASH.MD5)
 
             '**** Se crea la llave de 24 bytes usando el hash de 16
-            bKey = CryptDeriveKey(bHash, 24, 2)
+            bKey = CryptDeriveKey(bHash, 24, TYPE_HASH.MD5)
 
             '**** Ajustar la paridad de la llave
             MakeParity(bKey)
