@@ -573,10 +573,7 @@ Public Class RenvenixCrypAPI
     ''' <remarks>El usuario, si utiliza esta funcion, debe usar una de las del usuario</remarks>
     Private Function CalcHash(ByVal Data() As Byte, ByVal HashID As Integer) As Byte()
         Dim bReturn() As Byte
-        Dim sResult As String
         Dim objHash As HashAlgorithm
-
-        sResult = ""
 
         Try
             bReturn = Nothing
