@@ -624,8 +624,8 @@ Public Class RenvenixCrypAPI
         ReDim bBuffer2(63)
 
         For i = 0 To bBuffer1.Length - 1
-            bBuffer1(i) = CByte(&H36)
-            bBuffer2(i) = CByte(&H5C)
+            bBuffer1(i) = &H36
+            bBuffer2(i) = &H5C
         Next
 
         '**** Aplicar Xor de la llave con el buffer
