@@ -336,7 +336,7 @@ Public Class RenvenixCrypAPI
         Dim bData() As Byte
         Dim bVectorInic() As Byte
         Dim objCSP As TripleDESCryptoServiceProvider
-        Dim csEncStream As CryptoStream
+        Dim csDecStream As CryptoStream
         Dim MemStr As MemoryStream
 
         sResult = ""
@@ -369,9 +369,9 @@ Public Class RenvenixCrypAPI
 
             '**** Desencriptar los datos
             MemStr = New MemoryStream
-            csEncStream = New CryptoStream(MemStr, objCSP.CreateDecryptor, CryptoStreamMode.Write)
-            csEncStream.Write(bData, 0, bData.Length)
-            csEncStream.FlushFinalBlock()
+            csDecStream = New CryptoStream(MemStr, objCSP.CreateDecryptor, CryptoStreamMode.Write)
+            csDecStream.Write(bData, 0, bData.Length)
+            csDecStream.FlushFinalBlock()
             sResult = GetStringFromBytes(MemStr.ToArray)
 
         Catch ex As Exception
@@ -528,7 +528,7 @@ Public Class RenvenixCrypAPI
         Dim bData() As Byte
         Dim bVectorInic() As Byte
         Dim objCSP As DESCryptoServiceProvider
-        Dim csEncStream As CryptoStream
+        Dim csDecStream As CryptoStream
         Dim MemStr As MemoryStream
 
         sResult = ""
@@ -551,9 +551,9 @@ Public Class RenvenixCrypAPI
 
             '**** Desencriptar los datos
             MemStr = New MemoryStream
-            csEncStream = New CryptoStream(MemStr, objCSP.CreateDecryptor, CryptoStreamMode.Write)
-            csEncStream.Write(bData, 0, bData.Length)
-            csEncStream.FlushFinalBlock()
+            csDecStream = New CryptoStream(MemStr, objCSP.CreateDecryptor, CryptoStreamMode.Write)
+            csDecStream.Write(bData, 0, bData.Length)
+            csDecStream.FlushFinalBlock()
             sResult = GetStringFromBytes(MemStr.ToArray)
 
         Catch ex As Exception
