@@ -657,20 +657,20 @@ Public Class RenvenixCrypAPI
     ''' <summary>
     ''' Funcion para ajustar la paridad de una llave específica
     ''' </summary>
-    ''' <param name="byteString">Llave a ajustar paridad</param>
+    ''' <param name="bKey">Llave a ajustar paridad</param>
     ''' <remarks>
     ''' Recorre cada byte de la llave; si la cantidad de bits en 1 es par,
     ''' invierte el último bit para dejar el byte con paridad impar.
     ''' </remarks>
-    Private Sub MakeParity(ByVal byteString() As Byte)
+    Private Sub MakeParity(ByVal bKey() As Byte)
         Dim sTemp As String
         Dim i As Integer
         Dim iCounter As Integer
         Dim sKeyParity As String = ""
 
-        For i = 0 To byteString.Length - 1
+        For i = 0 To bKey.Length - 1
             '**** Convertir a binario
-            sTemp = Convert.ToString(byteString(i), 2).PadLeft(8, "0")
+            sTemp = Convert.ToString(bKey(i), 2).PadLeft(8, "0")
             '**** Contar los 1's
             iCounter = sTemp.Replace("0", "").Length
             '**** Definir los cambios en la paridad
@@ -687,7 +687,7 @@ Public Class RenvenixCrypAPI
                 sKeyParity = sTemp
             End If
             '**** Nueva llave ajustada de paridad
-            byteString(i) = Convert.ToByte(sKeyParity, 2)
+            bKey(i) = Convert.ToByte(sKeyParity, 2)
         Next
 
     End Sub
